@@ -32,8 +32,8 @@ Module Tests
     Private Sub PageShowsFormAndAccounts()
         Dim page As String = GetPage(New HttpClient())
         Check(page.Contains("App_Themes/bank_theme1/bank_theme1.css"), "no theme stylesheet")
-        Check(page.Contains("ctl00_uxHorizontalMenu_uxAddBeneficiary"), "no horizontal menu")
-        Check(page.Contains("ctl00_uxVerticalMenu_uxAddBeneficiary"), "no vertical menu")
+        Check(page.Contains("id=""ctl00_uxHorizontalMenu_uxAddBeneficiary"" href=""AddBeneficiary.aspx"""), "no horizontal menu")
+        Check(page.Contains("id=""ctl00_uxVerticalMenu_uxAddBeneficiary"" href=""AddBeneficiary.aspx"""), "no vertical menu")
         Dim rows(,) As String = {{"From Account", "uxFromAcc"}, {"Balance", "uxBalance"}, {"Branch", "uxBranch"},
             {"Beneficiary Account No", "uxBeneficiaryAccNo"}, {"Beneficiary Name", "uxBeneficiaryNm"}, {"Amount", "uxAmount"}}
         For i As Integer = 0 To rows.GetUpperBound(0)
