@@ -19,9 +19,12 @@ Partial Class AddBeneficiary
         Try
             ' Expects the session DataSet to hold at least two tables. A missing session entry or
             ' table raises an error, which is caught and shown in the message box.
-            Dim ds As DataSet = Session("HelpDesk_AccountList")
-            uxFromAcc.DataSource = ds.Tables(1) 'Cust Accounts
-            uxFromAcc.DataBind()
+            ' Bound on the first load only; view state keeps the list and the chosen account on postback.
+            If Not IsPostBack Then
+                Dim ds As DataSet = Session("HelpDesk_AccountList")
+                uxFromAcc.DataSource = ds.Tables(1) 'Cust Accounts
+                uxFromAcc.DataBind()
+            End If
 
         Catch Exp As Exception
             Pelravia.UserControls.MessageBox.Show(Exp.Message)

@@ -54,6 +54,8 @@ Module Tests
         Check(CountMarks(Post(client, page, "uxSave", "", "")) = 2, "Save with empty fields does not mark both")
         Check(CountMarks(Post(client, page, "uxSave", "00990100123", "Ravi Kumar")) = 0, "Save with both filled marks a field")
         Check(CountMarks(Post(client, page, "uxCancel", "", "")) = 0, "Cancel marks a field")
+        Dim saved As String = Post(client, page, "uxSave", "00990100123", "Ravi Kumar", "00110200361")
+        Check(Regex.IsMatch(saved, "<option selected=""selected"" value=""00110200361"">"), "Save loses the chosen account")
     End Sub
 
     Private Sub MissingAccountsTableShowsError()
@@ -76,7 +78,7 @@ Module Tests
     End Function
 
     ' Posts the page back as the browser does when the button is clicked.
-    Private Function Post(ByVal client As HttpClient, ByVal page As String, ByVal button As String, ByVal accountNo As String, ByVal name As String) As String
+    Private Function Post(ByVal client As HttpClient, ByVal page As String, ByVal button As String, ByVal accountNo As String, ByVal name As String, Optional ByVal fromAcc As String = Nothing) As String
         Dim fields As New Dictionary(Of String, String)
         For Each hidden As Match In Regex.Matches(page, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]*"" value=""([^""]*)""")
             fields(hidden.Groups(1).Value) = hidden.Groups(2).Value
@@ -84,6 +86,7 @@ Module Tests
         fields("ctl00$CPH_HelpDesk$" & button) = button
         fields("ctl00$CPH_HelpDesk$uxBeneficiaryAccNo") = accountNo
         fields("ctl00$CPH_HelpDesk$uxBeneficiaryNm") = name
+        If fromAcc IsNot Nothing Then fields("ctl00$CPH_HelpDesk$uxFromAcc") = fromAcc
         Dim response As HttpResponseMessage = client.PostAsync(PageUrl, New FormUrlEncodedContent(fields)).Result
         Return response.EnsureSuccessStatusCode().Content.ReadAsStringAsync().Result
     End Function
