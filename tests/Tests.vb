@@ -52,10 +52,10 @@ Module Tests
         Dim client As New HttpClient()
         Dim page As String = GetPage(client)
         Check(CountMarks(Post(client, page, "uxSave", "", "")) = 2, "Save with empty fields does not mark both")
-        Check(CountMarks(Post(client, page, "uxSave", "00990100123", "Ravi Kumar")) = 0, "Save with both filled marks a field")
-        Check(CountMarks(Post(client, page, "uxCancel", "", "")) = 0, "Cancel marks a field")
         Dim saved As String = Post(client, page, "uxSave", "00990100123", "Ravi Kumar", "00110200361")
-        Check(Regex.IsMatch(saved, "<option selected=""selected"" value=""00110200361"">"), "Save loses the chosen account")
+        Check(CountMarks(saved) = 0, "Save with both filled marks a field")
+        Check(saved.Contains("<option selected=""selected"" value=""00110200361"">"), "Save loses the chosen account")
+        Check(CountMarks(Post(client, page, "uxCancel", "", "")) = 0, "Cancel marks a field")
     End Sub
 
     Private Sub MissingAccountsTableShowsError()
