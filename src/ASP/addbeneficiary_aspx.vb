@@ -175,37 +175,27 @@ Namespace ASP
             ' end to end: 0+292=292, 292+338=630, 630+327=957, 957+403=1360, 1360+358=1718. Any
             ' edit to the markup shifts every later offset.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 292, True))
-            Dim fromAcc As DropDownList = __BuildControluxFromAcc()
-            parser.AddParsedSubObject(fromAcc)
+            parser.AddParsedSubObject(__BuildControluxFromAcc())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(292, 338, True))
-            Dim balance As Label = __BuildControluxBalance()
-            parser.AddParsedSubObject(balance)
+            parser.AddParsedSubObject(__BuildControluxBalance())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(630, 327, True))
-            Dim branch As DropDownList = __BuildControluxBranch()
-            parser.AddParsedSubObject(branch)
+            parser.AddParsedSubObject(__BuildControluxBranch())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(957, 403, True))
-            Dim beneficiaryAccNo As TextBox = __BuildControluxBeneficiaryAccNo()
-            parser.AddParsedSubObject(beneficiaryAccNo)
+            parser.AddParsedSubObject(__BuildControluxBeneficiaryAccNo())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-            Dim reqBenAcNo As RequiredFieldValidator = __BuildControluxReqBenAcNo()
-            parser.AddParsedSubObject(reqBenAcNo)
+            parser.AddParsedSubObject(__BuildControluxReqBenAcNo())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1360, 358, True))
-            Dim beneficiaryNm As TextBox = __BuildControluxBeneficiaryNm()
-            parser.AddParsedSubObject(beneficiaryNm)
+            parser.AddParsedSubObject(__BuildControluxBeneficiaryNm())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-            Dim reqBenNM As RequiredFieldValidator = __BuildControluxReqBenNM()
-            parser.AddParsedSubObject(reqBenNM)
+            parser.AddParsedSubObject(__BuildControluxReqBenNM())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1718, 327, True))
-            Dim amount As TextBox = __BuildControluxAmount()
-            parser.AddParsedSubObject(amount)
+            parser.AddParsedSubObject(__BuildControluxAmount())
             ' This closes the amount row and opens the right-aligned row that holds Save and
             ' Cancel. The tags must stay balanced with those in the resource slices.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                            </tr>" & vbCrLf & "                            " & vbCrLf & "                            <tr>" & vbCrLf & "                                <td colspan=""2"" align=""right"">" & vbCrLf & "                                    "))
-            Dim save As Button = __BuildControluxSave()
-            parser.AddParsedSubObject(save)
+            parser.AddParsedSubObject(__BuildControluxSave())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    " & vbCrLf & "                                    "))
-            Dim cancel As Button = __BuildControluxCancel()
-            parser.AddParsedSubObject(cancel)
+            parser.AddParsedSubObject(__BuildControluxCancel())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                            </tr>" & vbCrLf & "                        </table>" & vbCrLf & "                    "))
             Return ctrl
         End Function
@@ -238,12 +228,9 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control2(ByVal __ctrl As DataControlFieldCollection)
-            Dim nameField As BoundField = __BuildControl__control3()
-            __ctrl.Add(nameField)
-            Dim accountField As BoundField = __BuildControl__control4()
-            __ctrl.Add(accountField)
-            Dim ifscField As BoundField = __BuildControl__control5()
-            __ctrl.Add(ifscField)
+            __ctrl.Add(__BuildControl__control3())
+            __ctrl.Add(__BuildControl__control4())
+            __ctrl.Add(__BuildControl__control5())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -268,8 +255,7 @@ Namespace ASP
             ctrl.ID = "uxPanelBeneficiaryList"
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <table>" & vbCrLf & "                            <tr>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
-            Dim list As GridView = __BuildControluxBeneficiaryList()
-            parser.AddParsedSubObject(list)
+            parser.AddParsedSubObject(__BuildControluxBeneficiaryList())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                            </tr>" & vbCrLf & "                        </table>" & vbCrLf & "                    "))
             Return ctrl
         End Function
@@ -278,11 +264,9 @@ Namespace ASP
         Private Sub __BuildControlContent1(ByVal __ctrl As Control)
             Dim parser As IParserAccessor = __ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <div class=""page_title"">" & vbCrLf & "        Add New Beneficiary</div>" & vbCrLf & "    <div>" & vbCrLf & "        <table>" & vbCrLf & "            <tr>" & vbCrLf & "                <td>" & vbCrLf & "                    "))
-            Dim beneficiaryPanel As Panel = __BuildControluxPanelBeneficiary()
-            parser.AddParsedSubObject(beneficiaryPanel)
+            parser.AddParsedSubObject(__BuildControluxPanelBeneficiary())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                </td>" & vbCrLf & "            </tr>" & vbCrLf & "            <tr>" & vbCrLf & "                <td>" & vbCrLf & "                    "))
-            Dim listPanel As Panel = __BuildControluxPanelBeneficiaryList()
-            parser.AddParsedSubObject(listPanel)
+            parser.AddParsedSubObject(__BuildControluxPanelBeneficiaryList())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                </td>" & vbCrLf & "            </tr>" & vbCrLf & "        </table>" & vbCrLf & "    </div>" & vbCrLf))
         End Sub
 
