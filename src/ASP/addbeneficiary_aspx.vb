@@ -201,7 +201,7 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()> _
-        Private Function __BuildControl__control3() As BoundField
+        Private Function __BuildControlNameField() As BoundField
             Dim field As New BoundField()
             ' Each DataField must name a column in the data bound to uxBeneficiaryList, or binding
             ' throws.
@@ -211,7 +211,7 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()> _
-        Private Function __BuildControl__control4() As BoundField
+        Private Function __BuildControlBeneficiaryAccField() As BoundField
             Dim field As New BoundField()
             field.DataField = "BeneficiaryAcc"
             field.HeaderText = "Beneficiary Account"
@@ -219,7 +219,7 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()> _
-        Private Function __BuildControl__control5() As BoundField
+        Private Function __BuildControlIFSCCodeField() As BoundField
             Dim field As New BoundField()
             field.DataField = "IFSCCode"
             field.HeaderText = "IFSC Code"
@@ -227,10 +227,10 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()> _
-        Private Sub __BuildControl__control2(ByVal __ctrl As DataControlFieldCollection)
-            __ctrl.Add(__BuildControl__control3())
-            __ctrl.Add(__BuildControl__control4())
-            __ctrl.Add(__BuildControl__control5())
+        Private Sub __BuildControlBeneficiaryListColumns(ByVal columns As DataControlFieldCollection)
+            columns.Add(__BuildControlNameField())
+            columns.Add(__BuildControlBeneficiaryAccField())
+            columns.Add(__BuildControlIFSCCodeField())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -242,7 +242,7 @@ Namespace ASP
             ' Columns appear in this order: Name, Beneficiary Account, IFSC Code.
             ' AutoGenerateColumns is left at its default of True, so every source column is also
             ' appended after these three.
-            __BuildControl__control2(ctrl.Columns)
+            __BuildControlBeneficiaryListColumns(ctrl.Columns)
             Return ctrl
         End Function
 
